@@ -17,6 +17,13 @@ Public Class clsRobot
     End Property
 #End Region
 
+    ''' <summary>
+    ''' Releases a CAO object only where it is a COM object; any other needs no release.
+    ''' </summary>
+    Private Shared Sub ReleaseCom(ByVal obj As Object)
+        If System.Runtime.InteropServices.Marshal.IsComObject(obj) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(obj)
+    End Sub
+
 #Region "Robotとの接続"
     Public Function ConnectRobot(sOption As String) As Boolean
         ' Without the engine, False is returned and no message is shown.
@@ -33,12 +40,12 @@ Public Class clsRobot
             ' but AddRobot failed, only the controller is removed, and IsConnected stays False.
             If (Not (m_caoRob Is Nothing)) Then
                 m_caoCtrl.Robots.Remove(m_caoRob.Index)                                     'Robot Remove
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_caoRob)           'メモリ開放
+                ReleaseCom(m_caoRob)           'メモリ開放
                 m_caoRob = Nothing
             End If
             If (Not (m_caoCtrl Is Nothing)) Then
                 m_caoEng.Workspaces.Item(0).Controllers.Remove(m_caoCtrl.Index)             'Controller Remove
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_caoCtrl)          'メモリ開放
+                ReleaseCom(m_caoCtrl)          'メモリ開放
                 m_caoCtrl = Nothing
             End If
             Return False
@@ -58,13 +65,13 @@ Public Class clsRobot
                 ' The robot is removed through its controller, so it must go before the
                 ' controller.
                 m_caoCtrl.Robots.Remove(m_caoRob.Index)                         'Robot Remove
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_caoRob)   'メモリ開放
+                ReleaseCom(m_caoRob)   'メモリ開放
                 m_caoRob = Nothing
             End If
 
             'Controller
             m_caoEng.Workspaces.Item(0).Controllers.Remove(m_caoCtrl.Index)     'Controller Remove
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_caoCtrl)  'メモリ開放
+            ReleaseCom(m_caoCtrl)  'メモリ開放
             m_caoCtrl = Nothing
 
             Return True
@@ -147,7 +154,7 @@ ErrorExit:
 ErrorExit:
         If Not caoVar Is Nothing Then
             m_caoCtrl.Variables.Remove(caoVar.Index)                'Variable Remove
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(caoVar)     'メモリ開放
+            ReleaseCom(caoVar)     'メモリ開放
             caoVar = Nothing
         End If
     End Function
@@ -181,7 +188,7 @@ ErrorExit:
 ErrorExit:
         If Not caoVar Is Nothing Then
             m_caoCtrl.Variables.Remove(caoVar.Index)                'Variable Remove
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(caoVar)     'メモリ開放
+            ReleaseCom(caoVar)     'メモリ開放
             caoVar = Nothing
         End If
 
@@ -214,7 +221,7 @@ ErrorExit:
 ErrorExit:
         If Not caoVar Is Nothing Then
             m_caoRob.Variables.Remove(caoVar.Index)                 'Variable Remove
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(caoVar)     'メモリ開放
+            ReleaseCom(caoVar)     'メモリ開放
             caoVar = Nothing
         End If
 
@@ -274,7 +281,7 @@ ErrorExit:
 ErrorExit:
         If Not caoVar Is Nothing Then
             m_caoCtrl.Variables.Remove(caoVar.Index)                'Variable Remove
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(caoVar)     'メモリ開放
+            ReleaseCom(caoVar)     'メモリ開放
             caoVar = Nothing
         End If
 
