@@ -28,6 +28,16 @@ Partial Class frmMain
         Me.btnConnect = New System.Windows.Forms.Button()
         Me.btnSetting = New System.Windows.Forms.Button()
         Me.btnNonStopSetting = New System.Windows.Forms.Button()
+        Me.lblJobs = New System.Windows.Forms.Label()
+        Me.lstJobs = New System.Windows.Forms.ListBox()
+        Me.btnAddJob = New System.Windows.Forms.Button()
+        Me.btnDeleteJob = New System.Windows.Forms.Button()
+        Me.lblPoints = New System.Windows.Forms.Label()
+        Me.lstPoints = New System.Windows.Forms.ListBox()
+        Me.btnAddPoint = New System.Windows.Forms.Button()
+        Me.btnDeletePoint = New System.Windows.Forms.Button()
+        Me.pgPoint = New System.Windows.Forms.PropertyGrid()
+        Me.btnTeach = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'lblAddress
@@ -58,10 +68,77 @@ Partial Class frmMain
         Me.btnNonStopSetting.Name = "btnNonStopSetting"
         Me.btnNonStopSetting.UseVisualStyleBackColor = True
         '
+        'lblJobs
+        '
+        resources.ApplyResources(Me.lblJobs, "lblJobs")
+        Me.lblJobs.Name = "lblJobs"
+        '
+        'lstJobs
+        '
+        resources.ApplyResources(Me.lstJobs, "lstJobs")
+        Me.lstJobs.Name = "lstJobs"
+        Me.lstJobs.IntegralHeight = False
+        '
+        'btnAddJob
+        '
+        resources.ApplyResources(Me.btnAddJob, "btnAddJob")
+        Me.btnAddJob.Name = "btnAddJob"
+        Me.btnAddJob.UseVisualStyleBackColor = True
+        '
+        'btnDeleteJob
+        '
+        resources.ApplyResources(Me.btnDeleteJob, "btnDeleteJob")
+        Me.btnDeleteJob.Name = "btnDeleteJob"
+        Me.btnDeleteJob.UseVisualStyleBackColor = True
+        '
+        'lblPoints
+        '
+        resources.ApplyResources(Me.lblPoints, "lblPoints")
+        Me.lblPoints.Name = "lblPoints"
+        '
+        'lstPoints
+        '
+        resources.ApplyResources(Me.lstPoints, "lstPoints")
+        Me.lstPoints.Name = "lstPoints"
+        Me.lstPoints.IntegralHeight = False
+        '
+        'btnAddPoint
+        '
+        resources.ApplyResources(Me.btnAddPoint, "btnAddPoint")
+        Me.btnAddPoint.Name = "btnAddPoint"
+        Me.btnAddPoint.UseVisualStyleBackColor = True
+        '
+        'btnDeletePoint
+        '
+        resources.ApplyResources(Me.btnDeletePoint, "btnDeletePoint")
+        Me.btnDeletePoint.Name = "btnDeletePoint"
+        Me.btnDeletePoint.UseVisualStyleBackColor = True
+        '
+        'pgPoint
+        '
+        resources.ApplyResources(Me.pgPoint, "pgPoint")
+        Me.pgPoint.Name = "pgPoint"
+        '
+        'btnTeach
+        '
+        resources.ApplyResources(Me.btnTeach, "btnTeach")
+        Me.btnTeach.Name = "btnTeach"
+        Me.btnTeach.UseVisualStyleBackColor = True
+        '
         'frmMain
         '
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.btnTeach)
+        Me.Controls.Add(Me.pgPoint)
+        Me.Controls.Add(Me.btnDeletePoint)
+        Me.Controls.Add(Me.btnAddPoint)
+        Me.Controls.Add(Me.lstPoints)
+        Me.Controls.Add(Me.lblPoints)
+        Me.Controls.Add(Me.btnDeleteJob)
+        Me.Controls.Add(Me.btnAddJob)
+        Me.Controls.Add(Me.lstJobs)
+        Me.Controls.Add(Me.lblJobs)
         Me.Controls.Add(Me.btnNonStopSetting)
         Me.Controls.Add(Me.btnSetting)
         Me.Controls.Add(Me.btnConnect)
@@ -77,4 +154,14 @@ Partial Class frmMain
     Friend WithEvents btnConnect As System.Windows.Forms.Button
     Friend WithEvents btnSetting As System.Windows.Forms.Button
     Friend WithEvents btnNonStopSetting As System.Windows.Forms.Button
+    Friend WithEvents lblJobs As System.Windows.Forms.Label
+    Friend WithEvents lstJobs As System.Windows.Forms.ListBox
+    Friend WithEvents btnAddJob As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteJob As System.Windows.Forms.Button
+    Friend WithEvents lblPoints As System.Windows.Forms.Label
+    Friend WithEvents lstPoints As System.Windows.Forms.ListBox
+    Friend WithEvents btnAddPoint As System.Windows.Forms.Button
+    Friend WithEvents btnDeletePoint As System.Windows.Forms.Button
+    Friend WithEvents pgPoint As System.Windows.Forms.PropertyGrid
+    Friend WithEvents btnTeach As System.Windows.Forms.Button
 End Class
