@@ -38,6 +38,10 @@ Partial Class frmMain
         Me.btnDeletePoint = New System.Windows.Forms.Button()
         Me.pgPoint = New System.Windows.Forms.PropertyGrid()
         Me.btnTeach = New System.Windows.Forms.Button()
+        Me.btnSend = New System.Windows.Forms.Button()
+        Me.btnReceive = New System.Windows.Forms.Button()
+        Me.btnGenerate = New System.Windows.Forms.Button()
+        Me.lblStatus = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
         'lblAddress
@@ -125,10 +129,37 @@ Partial Class frmMain
         Me.btnTeach.Name = "btnTeach"
         Me.btnTeach.UseVisualStyleBackColor = True
         '
+        'btnSend
+        '
+        resources.ApplyResources(Me.btnSend, "btnSend")
+        Me.btnSend.Name = "btnSend"
+        Me.btnSend.UseVisualStyleBackColor = True
+        '
+        'btnReceive
+        '
+        resources.ApplyResources(Me.btnReceive, "btnReceive")
+        Me.btnReceive.Name = "btnReceive"
+        Me.btnReceive.UseVisualStyleBackColor = True
+        '
+        'btnGenerate
+        '
+        resources.ApplyResources(Me.btnGenerate, "btnGenerate")
+        Me.btnGenerate.Name = "btnGenerate"
+        Me.btnGenerate.UseVisualStyleBackColor = True
+        '
+        'lblStatus
+        '
+        resources.ApplyResources(Me.lblStatus, "lblStatus")
+        Me.lblStatus.Name = "lblStatus"
+        '
         'frmMain
         '
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.lblStatus)
+        Me.Controls.Add(Me.btnGenerate)
+        Me.Controls.Add(Me.btnReceive)
+        Me.Controls.Add(Me.btnSend)
         Me.Controls.Add(Me.btnTeach)
         Me.Controls.Add(Me.pgPoint)
         Me.Controls.Add(Me.btnDeletePoint)
@@ -164,4 +195,8 @@ Partial Class frmMain
     Friend WithEvents btnDeletePoint As System.Windows.Forms.Button
     Friend WithEvents pgPoint As System.Windows.Forms.PropertyGrid
     Friend WithEvents btnTeach As System.Windows.Forms.Button
+    Friend WithEvents btnSend As System.Windows.Forms.Button
+    Friend WithEvents btnReceive As System.Windows.Forms.Button
+    Friend WithEvents btnGenerate As System.Windows.Forms.Button
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
 End Class

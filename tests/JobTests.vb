@@ -38,6 +38,9 @@ Public Class JobTests
         Assert.Equal({"P2"}, Names(frm.lstPoints))
         Assert.Equal("P2", points.Item(1).Name)
         Assert.Equal({Strings.STR_SELECT_INSPECTION_POINT_NAME}, Dialogs.Answer(AddressOf frm.btnDeletePoint.PerformClick, DialogResult.OK))
+        Dialogs.Answer(AddressOf frm.btnDeleteJob.PerformClick, DialogResult.Yes)
+        Assert.Empty(frm.lstPoints.Items)
+        Assert.Null(frm.pgPoint.SelectedObject)
     End Sub
 
     <Fact>
