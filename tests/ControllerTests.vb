@@ -65,6 +65,7 @@ Public Class ControllerTests
     <Fact>
     Public Sub PathOfTheSelectedJobIsGeneratedAndTransferred()
         Assert.Equal({Strings.STR_SELECT_JOB}, Dialogs.Answer(AddressOf frm.btnGenerate.PerformClick, DialogResult.OK))
+        m_dblCoef = 0.7
         AddJob("Other")
         AddJob("Path", New clsPoint With {.Name = "a", .FIG = 0}, New clsPoint With {.Name = "b", .X = 12, .Y = 20, .FIG = 0}, New clsPoint With {.Name = "c", .X = 20, .FIG = 0})
         frm.lstJobs.Items.AddRange({"Other", "Path"})

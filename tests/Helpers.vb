@@ -66,6 +66,6 @@ Public MustInherit Class MainFormTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        frm.Close()
+        If Not frm.IsDisposed Then frm.Close()
     End Sub
 End Class

@@ -15,6 +15,11 @@ Public Class SettingsTests
         Assert.StartsWith("RobotController Connect Failure.", shown.Single())
         Assert.False(frm.m_objRobot.IsConnected)
         Assert.Equal("Connect", frm.btnConnect.Text)
+
+        frm.txtAddress.Text = "127.0.0.1"
+        frm.btnConnect.PerformClick()
+        frm.Close()
+        Assert.False(frm.m_objRobot.IsConnected)
     End Sub
 
     <Fact>
