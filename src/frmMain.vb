@@ -114,8 +114,9 @@ Public Class frmMain
     End Function
 
     Private Function SelectedPoint() As clsPoint
-        If SelectedProduct() Is Nothing OrElse lstPoints.SelectedIndex < 0 Then Return Nothing
-        Return SelectedProduct().Points.Item(lstPoints.SelectedIndex + 1)
+        Dim objProduct As clsProduct = SelectedProduct()
+        If objProduct Is Nothing OrElse lstPoints.SelectedIndex < 0 Then Return Nothing
+        Return objProduct.Points.Item(lstPoints.SelectedIndex + 1)
     End Function
 
     ''' <summary>
