@@ -47,20 +47,20 @@ Public Class frmNonStopSetting
                 Exit Sub
             End If
 
-            ' VALを使用して速度（0から100）と次数（0から1）が正しい	
-            If Val(txtExtSpeed.Text) < 0 Or Val(txtExtSpeed.Text) > 100 Then
+            ' CDblを使用して速度（0から100）と次数（0から1）が正しい	
+            If CDbl(txtExtSpeed.Text) < 0 Or CDbl(txtExtSpeed.Text) > 100 Then
                 MsgBox(My.Resources.STR_INVALID_SPEED_DATA & vbCrLf & My.Resources.STR_TOTAL_SPEED, MsgBoxStyle.Critical, "NPManager")
                 Exit Sub
             End If
-            If Val(txtCorrectCoef.Text) < 0 Or Val(txtCorrectCoef.Text) > 1 Then
+            If CDbl(txtCorrectCoef.Text) < 0 Or CDbl(txtCorrectCoef.Text) > 1 Then
                 MsgBox(My.Resources.STR_INVALID_COEF_DATA & vbCrLf & My.Resources.STR_COEF_DATA, MsgBoxStyle.Critical, "NPManager")
                 Exit Sub
             End If
 
             ' Both bounds are inclusive, speed 0 to 100 and coefficient 0 to 1, so 100 and 0.7
             ' pass while 100.5 or 1.2 are rejected.
-            m_dblSpeed = Val(txtExtSpeed.Text)
-            m_dblCoef = Val(txtCorrectCoef.Text)
+            m_dblSpeed = CDbl(txtExtSpeed.Text)
+            m_dblCoef = CDbl(txtCorrectCoef.Text)
 
             ' Confirmation is shown only after both values have been stored.
             strMsg = My.Resources.STR_CHANGED_SPEED_COEF

@@ -53,6 +53,7 @@ Public Class SettingsTests
 
         Assert.Equal({Strings.STR_CHANGED_SPEED_COEF}, enter("50", "0.5"))
         Assert.Equal({Strings.STR_INVALID_SPEED_DATA & vbCrLf & Strings.STR_TOTAL_SPEED}, enter("100.5", "0.2"))
+        Assert.Equal({Strings.STR_INVALID_SPEED_DATA & vbCrLf & Strings.STR_TOTAL_SPEED}, enter("1,000", "0.2"))
         Assert.Equal({Strings.STR_INVALID_COEF_DATA & vbCrLf & Strings.STR_COEF_DATA}, enter("40", "1.2"))
         Assert.Equal({Strings.STR_INPUT_SPEED_NUM_DATA}, enter("fast", "0.2"))
         Assert.Equal(50.0, m_dblSpeed)
