@@ -17,18 +17,18 @@ Public Class frmSetting
         Dim lPointCnt As Long
         Dim varSize As Object = Nothing
 
-        lProductCnt = CLng(Me.txtJobCnt.Text)
-        lPointCnt = CLng(Me.txtPointCnt.Text)
-
-        '製品用の新しいデフォールト値の新しいプロジェクト用を作る
-        If setProjectInfo(lProductCnt, lPointCnt, varSize) = False Then
-            MsgBox(My.Resources.STR_FAILED_TO_SET_JOBS_OR_INSPECTION, MsgBoxStyle.Critical, "NPManager")
-            Exit Sub
-        End If
-
-        ' The grid is cleared first so repeated clicks show a single set of four rows, in the I,
-        ' F, P, S order in which setProjectInfo fills VarSize.
         Try
+            lProductCnt = CLng(Me.txtJobCnt.Text)
+            lPointCnt = CLng(Me.txtPointCnt.Text)
+
+            '製品用の新しいデフォールト値の新しいプロジェクト用を作る
+            If setProjectInfo(lProductCnt, lPointCnt, varSize) = False Then
+                MsgBox(My.Resources.STR_FAILED_TO_SET_JOBS_OR_INSPECTION, MsgBoxStyle.Critical, "NPManager")
+                Exit Sub
+            End If
+
+            ' The grid is cleared first so repeated clicks show a single set of four rows, in the I,
+            ' F, P, S order in which setProjectInfo fills VarSize.
             'リストをクリア
             grdVarSize.Rows.Clear()
 

@@ -143,14 +143,14 @@ Module modRobot
         Dim lPStart As Long
         Dim lSStart As Long
 
+        lIStart = IDX_I_PRODUCT_POINTS + lProductCount + (lPointCount * ID_I_COUNT * lProductCount)
+        lFStart = IDX_F_START + (lPointCount * ID_F_COUNT * lProductCount)
+        lPStart = IDX_P_START + (lPointCount * ID_P_COUNT * lProductCount)
+        lSStart = IDX_S_START + lProductCount + (lPointCount * lProductCount)
+
         '設定されたプロジェクト情報を取得
         m_lProductCntMax = lProductCount
         m_lPointCntMax = lPointCount
-
-        lIStart = IDX_I_PRODUCT_POINTS + m_lProductCntMax + (m_lPointCntMax * ID_I_COUNT * m_lProductCntMax)
-        lFStart = IDX_F_START + (m_lPointCntMax * ID_F_COUNT * m_lProductCntMax)
-        lPStart = IDX_P_START + (m_lPointCntMax * ID_P_COUNT * m_lProductCntMax)
-        lSStart = IDX_S_START + m_lProductCntMax + (m_lPointCntMax * m_lProductCntMax)
 
         'グローバル変数のサイズ
         IDX_I_START = IDX_I_PRODUCT_POINTS + m_lProductCntMax

@@ -29,14 +29,21 @@ Public Class SettingsTests
             Sub(dlg As Form)
                 Dim setting = DirectCast(dlg, frmSetting)
                 Assert.Equal("10", setting.txtJobCnt.Text)
+                ' An empty count is refused; one too large for the controller still gets its sizes.
+                setting.txtJobCnt.Text = ""
+                setting.btnOK.PerformClick()
+                setting.txtJobCnt.Text = "100000"
+                setting.txtPointCnt.Text = "100000"
+                setting.btnOK.PerformClick()
+                Assert.Equal(10000100155L, setting.grdVarSize.Rows(0).Cells(1).Value)
                 setting.txtJobCnt.Text = "5"
                 setting.txtPointCnt.Text = "20"
                 setting.btnOK.PerformClick()
                 rows.AddRange(setting.grdVarSize.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value & "=" & r.Cells(1).Value)))
-            End Sub, DialogResult.OK)
+            End Sub, DialogResult.OK, DialogResult.OK, DialogResult.OK)
         ' I: 155 + 5 jobs + 5 * 20 points; F: 150 + 4 a point; P: 150 + 6 a point; S: 150 + 5 + 100.
         Assert.Equal({"I=260", "F=550", "P=750", "S=255"}, rows)
-        Assert.Equal({Strings.STR_CHANGE_GVARS_SIZE}, shown)
+        Assert.Equal({Strings.STR_FAILED_TO_SET_JOBS_OR_INSPECTION, Strings.STR_CHANGE_GVARS_SIZE, Strings.STR_CHANGE_GVARS_SIZE}, shown)
         Assert.Equal(5, m_lProductCntMax)
         Assert.Equal(20, m_lPointCntMax)
     End Sub
