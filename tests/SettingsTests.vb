@@ -73,5 +73,7 @@ Public Class SettingsTests
         Assert.True(setProjectInfo(3, 7, size))
         Assert.Equal(IDX_I_PRODUCT_POINTS + 3, IDX_I_START)
         Assert.Equal(New Object() {CLng(IDX_I_START + 21), CLng(IDX_F_START + 84), CLng(IDX_P_START + 126), CLng(IDX_S_START + 24)}, size)
+        SetDefaultVal()
+        Assert.Equal(IDX_I_PRODUCT_POINTS + DEF_PRODUCTS_MAX, IDX_I_START)
     End Sub
 End Class
