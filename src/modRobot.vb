@@ -133,7 +133,7 @@ Module modRobot
         IDX_S_START = SYS_VAL_AREA + DEF_VAL_OFFSET
         m_lProductCntMax = DEF_PRODUCTS_MAX
         m_lPointCntMax = DEF_POINTS_MAX
-        m_sngAlignment = New Single() {1, 2, 3, 4, 5, 6, 0}
+        m_sngAlignment = New Single() {0, 0, 0, 0, 0, 0, 0}
     End Sub
 
     'すべてのタイプの変量における段階的な計算されたインデックスおよび現在の最高記録を元に設定の最高記録、作業ごとのすべての新しい要素数、ポイント数を送る
