@@ -163,14 +163,16 @@ Hell:
         Return Nothing
     End Function
     ''' <summary>
-    ''' Integer or Long removes by position and String by exact name; other types do nothing.
+    ''' Integer or Long removes by position and String by exact name; other types, and a name
+    ''' no point has, do nothing.
     ''' </summary>
     Public Sub Remove(ByVal varIndex As Object)
         Select Case VarType(varIndex)
             Case VariantType.Integer, VariantType.Long
                 m_colPoints.Remove(CInt(varIndex))
             Case VariantType.String
-                m_colPoints.Remove(findIndex(CStr(varIndex)))
+                Dim nIndex As Integer = findIndex(CStr(varIndex))
+                If nIndex <> 0 Then m_colPoints.Remove(nIndex)
         End Select
     End Sub
     Public Sub Clear()

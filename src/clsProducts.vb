@@ -92,15 +92,16 @@ Hell:
         Return Nothing
     End Function
     ''' <summary>
-    ''' Whole numbers remove by 1-based position and strings by exact name; any other type is
-    ''' ignored.
+    ''' Whole numbers remove by 1-based position and strings by exact name; any other type, and
+    ''' a name no product has, is ignored.
     ''' </summary>
     Public Sub Remove(ByVal varIndex As Object)
         Select Case VarType(varIndex)
             Case VariantType.Integer, VariantType.Long
                 m_colProducts.Remove(CInt(varIndex))
             Case VariantType.String
-                m_colProducts.Remove(findIndex(CStr(varIndex)))
+                Dim nIndex As Integer = findIndex(CStr(varIndex))
+                If nIndex <> 0 Then m_colProducts.Remove(nIndex)
         End Select
     End Sub
     Public Sub Clear()
