@@ -31,7 +31,7 @@ Public Class clsRobot
 
         Try
             'Robot Controller接続
-            m_caoCtrl = m_caoEng.Workspaces.Item(0).AddController("RC", "CaoProv.DENSO.RC8", "", sOption)
+            m_caoCtrl = m_caoEng.Workspaces.Item(0).AddController("RC", CAO_PROV_RC8_NAME, "", sOption)
             m_caoRob = m_caoCtrl.AddRobot("Rob")
         Catch ex As Exception
             MsgBox("RobotController Connect Failure." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "NPManager")
