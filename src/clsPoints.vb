@@ -128,7 +128,7 @@ Public Class clsPoints
     ''' negative value appends.
     ''' </summary>
     Public Function Add(Optional ByVal objAddPoint As clsPoint = Nothing, Optional ByVal nextIndex As Long = -1) As clsPoint
-        On Error GoTo Hell
+        On Error GoTo ErrorExit
 
         Dim p As clsPoint
         If objAddPoint Is Nothing Then
@@ -158,7 +158,7 @@ Public Class clsPoints
         Return p
 
 ' Errors such as nextIndex beyond Count land here; nothing is added and Nothing is returned.
-Hell:
+ErrorExit:
 
         Return Nothing
     End Function

@@ -56,7 +56,7 @@ Public Class clsProducts
     ''' front and a negative value appends.
     ''' </summary>
     Public Function Add(Optional ByVal objAddProduct As clsProduct = Nothing, Optional ByVal nextIndex As Long = -1) As clsProduct
-        On Error GoTo Hell
+        On Error GoTo ErrorExit
 
         Dim p As clsProduct
         If objAddProduct Is Nothing Then
@@ -87,7 +87,7 @@ Public Class clsProducts
         Return p
 
 ' Any failed insert, such as nextIndex past Count, ends here with nothing added.
-Hell:
+ErrorExit:
 
         Return Nothing
     End Function
