@@ -400,7 +400,7 @@ ErrorExit:
         Dim Nxtj() As Double
         Dim strPos As String
 
-        Dim iosTmp As Double
+        Dim dblFig As Double
 
         Try
             'Fig情報に「-1」が設定されていない場合
@@ -420,27 +420,27 @@ ErrorExit:
 
                 'CheckされたデータのJ1に対して、身体の遠い方とする
                 If (Math.Abs(Nxtj(0) - Prvj(0)) > 90) Then
-                    iosTmp = Nxt(6)
-                    If (CLng(iosTmp) And 1) = 1 Then
+                    dblFig = Nxt(6)
+                    If (CLng(dblFig) And 1) = 1 Then
                         ' The masks 254, 253 and 251 also clear every bit above the low eight, so
                         ' those bits are not carried over once any toggle runs.
-                        iosTmp = CLng(iosTmp) And 254
+                        dblFig = CLng(dblFig) And 254
                     Else
-                        iosTmp = CLng(iosTmp) Or 1
+                        dblFig = CLng(dblFig) Or 1
                     End If
-                    If (CLng(iosTmp) And 2) = 2 Then
-                        iosTmp = CLng(iosTmp) And 253
+                    If (CLng(dblFig) And 2) = 2 Then
+                        dblFig = CLng(dblFig) And 253
                     Else
-                        iosTmp = CLng(iosTmp) Or 2
+                        dblFig = CLng(dblFig) Or 2
                     End If
-                    If (CLng(iosTmp) And 4) = 4 Then
-                        iosTmp = CLng(iosTmp) And 251
+                    If (CLng(dblFig) And 4) = 4 Then
+                        dblFig = CLng(dblFig) And 251
                     Else
-                        iosTmp = CLng(iosTmp) Or 4
+                        dblFig = CLng(dblFig) Or 4
                     End If
                     ' Nxt is an array passed by reference value, so this write also changes the
                     ' caller's array.
-                    Nxt(6) = iosTmp
+                    Nxt(6) = dblFig
 
                     'Check移動先をnewJVを元に修正
                     strPos = "P(" &
@@ -455,13 +455,13 @@ ErrorExit:
 
                 'Checkされたデータのj4に若干のマージンをとる
                 If (Math.Abs(Nxtj(3) - Prvj(3)) > 90) Then
-                    iosTmp = Nxt(6)
-                    If (CLng(iosTmp) And 16) = 16 Then
-                        iosTmp = CLng(iosTmp) And 239
+                    dblFig = Nxt(6)
+                    If (CLng(dblFig) And 16) = 16 Then
+                        dblFig = CLng(dblFig) And 239
                     Else
-                        iosTmp = CLng(iosTmp) Or 16
+                        dblFig = CLng(dblFig) Or 16
                     End If
-                    Nxt(6) = iosTmp
+                    Nxt(6) = dblFig
 
                     'Check移動先をnewJVを元に修正
                     strPos = "P(" &
@@ -474,13 +474,13 @@ ErrorExit:
 
                 'Checkされたデータのj6に若干のマージンをとる
                 If (Math.Abs(Nxtj(5) - Prvj(5)) > 90) Then
-                    iosTmp = Nxt(6)
-                    If (CLng(iosTmp) And 8) = 8 Then
-                        iosTmp = CLng(iosTmp) And 247
+                    dblFig = Nxt(6)
+                    If (CLng(dblFig) And 8) = 8 Then
+                        dblFig = CLng(dblFig) And 247
                     Else
-                        iosTmp = CLng(iosTmp) Or 8
+                        dblFig = CLng(dblFig) Or 8
                     End If
-                    Nxt(6) = iosTmp
+                    Nxt(6) = dblFig
 
                     'Check移動先をnewJVを元に修正
                     strPos = "P(" &
