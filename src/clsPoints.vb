@@ -206,7 +206,7 @@ ErrorExit:
                 Dim strResults(Me.m_colPoints.Count - 1) As String
                 For nCnt = 1 To Me.m_colPoints.Count
                     If Not m_colPoints Is Nothing Then
-                        strResults(nCnt - 1) = CStr(m_colPoints.Item(nCnt).Name)
+                        strResults(nCnt - 1) = m_colPoints.Item(nCnt).Name
                     End If
                 Next
                 Return strResults

@@ -135,8 +135,7 @@ ErrorExit:
                 Dim strResults(Me.m_colProducts.Count - 1) As String
                 For nCnt = 1 To Me.m_colProducts.Count
                     If Not m_colProducts Is Nothing Then
-                        Dim p = m_colProducts.Item(nCnt)
-                        strResults(nCnt - 1) = p.Name
+                        strResults(nCnt - 1) = m_colProducts.Item(nCnt).Name
                     End If
                 Next
                 Return strResults

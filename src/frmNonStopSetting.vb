@@ -32,8 +32,6 @@ Public Class frmNonStopSetting
         '      ユーザーが入力した外部速度と補正係数を計算
         '      全体速度ファンクションに使用
         '///////////////////////////////////////////////////////////////////////////////////
-        Dim strMsg As String
-
         ' All four checks run before either global is written, so a rejected entry leaves both
         ' speed and coefficient unchanged.
         Try
@@ -63,8 +61,7 @@ Public Class frmNonStopSetting
             m_dblCoef = CDbl(txtCorrectCoef.Text)
 
             ' Confirmation is shown only after both values have been stored.
-            strMsg = My.Resources.STR_CHANGED_SPEED_COEF
-            MsgBox(strMsg, MsgBoxStyle.OkOnly, "NPManager")
+            MsgBox(My.Resources.STR_CHANGED_SPEED_COEF, MsgBoxStyle.OkOnly, "NPManager")
         Catch ex As Exception
         End Try
 

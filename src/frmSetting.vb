@@ -33,10 +33,10 @@ Public Class frmSetting
             grdVarSize.Rows.Clear()
 
             'すべてのタイプのサイズ情報をリスト
-            grdVarSize.Rows.Add(New Object() {"I", CLng(varSize(0))})
-            grdVarSize.Rows.Add(New Object() {"F", CLng(varSize(1))})
-            grdVarSize.Rows.Add(New Object() {"P", CLng(varSize(2))})
-            grdVarSize.Rows.Add(New Object() {"S", CLng(varSize(3))})
+            grdVarSize.Rows.Add(New Object() {"I", varSize(0)})
+            grdVarSize.Rows.Add(New Object() {"F", varSize(1)})
+            grdVarSize.Rows.Add(New Object() {"P", varSize(2)})
+            grdVarSize.Rows.Add(New Object() {"S", varSize(3)})
 
             'サイズ情報を書き換える
             MsgBox(My.Resources.STR_CHANGE_GVARS_SIZE, MsgBoxStyle.OkOnly, "NPManager")
